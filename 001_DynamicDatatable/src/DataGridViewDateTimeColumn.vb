@@ -295,7 +295,9 @@ Public Class DataGridViewDateTimeColumn : Inherits DataGridViewColumn
                     Try
                         paintingDateTimeControl.Text = CStr(formattedValue)
                     Catch ex As Exception
-                        paintingDateTimeControl.Text = String.Empty
+                        ' An empty value (the new-row line, DBNull) has no date to show, so the
+                        ' control is not drawn and the cell paints empty.
+                        valBounds.Width = 0
                     End Try
 
                     ' It doesn't look like Opacity is supported for the children of a Clearcontrol - only the first level
@@ -340,7 +342,13 @@ Public Class DataGridViewDateTimeColumn : Inherits DataGridViewColumn
             ' The base call positions the editing panel. PositionEditingPanel then returns the
             ' control's bounds inside it, and these get the same inset and vertical alignment used
             ' when painting.
-            Dim editingControlBounds As Rectangle = Me.PositionEditingPanel(cellBounds, cellClip, cellStyle, singleVerticalBorderAdded, singleHorizontalBorderAdded, isFirstDisplayedColumn, isFirstDisplayedRow)
+            Dim editingControlBounds As Rectangle
+            Try
+                editingControlBounds = Me.PositionEditingPanel(cellBounds, cellClip, cellStyle, singleVerticalBorderAdded, singleHorizontalBorderAdded, isFirstDisplayedColumn, isFirstDisplayedRow)
+            Catch ex As NotImplementedException
+                ' Mono's grid has no editing panel; the base call has already placed its editor.
+                Return
+            End Try
             editingControlBounds = GetAdjustedEditingControlBounds(editingControlBounds, cellStyle)
             DataGridView.EditingControl.Location = New Point(editingControlBounds.X, editingControlBounds.Y)
             DataGridView.EditingControl.Size = New Size(editingControlBounds.Width, editingControlBounds.Height)

@@ -19,7 +19,8 @@ Public Class DateTimeControl
     Protected Overridable Sub OnValueChanged(ByVal e As System.EventArgs)
         lock = True
 
-        Dim h As Integer = DP.Value.Hour
+        ' NHour shows the 12-hour clock: 12 for the hours 0 and 12, 3 for 15.
+        Dim h As Integer = (DP.Value.Hour + 11) Mod 12 + 1
         If h <> NHour.Value Then
             NHour.Value = h
         End If
@@ -75,13 +76,13 @@ Public Class DateTimeControl
     Private Sub NHour_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles NHour.ValueChanged
         If lock Then Exit Sub
         'Change the date value.
-        DP.Value = DP.Value.Date.AddHours(NHour.Value - 1 + (12 * CmbAMPM.SelectedIndex)).AddMinutes(DP.Value.Minute).AddSeconds(DP.Value.Second)
+        DP.Value = DP.Value.Date.AddHours(NHour.Value Mod 12 + (12 * CmbAMPM.SelectedIndex)).AddMinutes(DP.Value.Minute).AddSeconds(DP.Value.Second)
     End Sub
 
     Private Sub CmbAMPM_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CmbAMPM.SelectedIndexChanged
         If lock Then Exit Sub
         'Change the date value.
-        DP.Value = DP.Value.Date.AddHours(NHour.Value - 1 + (12 * CmbAMPM.SelectedIndex)).AddMinutes(DP.Value.Minute).AddSeconds(DP.Value.Second)
+        DP.Value = DP.Value.Date.AddHours(NHour.Value Mod 12 + (12 * CmbAMPM.SelectedIndex)).AddMinutes(DP.Value.Minute).AddSeconds(DP.Value.Second)
     End Sub
 
     Private Sub NMin_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles NMin.ValueChanged

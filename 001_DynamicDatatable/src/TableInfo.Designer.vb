@@ -1103,7 +1103,7 @@ Partial Public Class TableInfo
                         Return "Bit"
                     Case "Int16", "Short"
                         Return "Smallint"
-                    Case "DateTime", "Double", "Single"
+                    Case "DateTime", "Double", "Single", "Decimal"
                         Return Type
                     Case "Guid"
                         Return "GUID"

@@ -464,6 +464,13 @@ Public Class SplitButton
 
 #Region "Helper Functions"
     ''' <summary>
+    ''' The arrow part takes the right ArrowWidth pixels of the client area at full height, beside
+    ''' the text box that OnPaint draws. A 75x23 button with ArrowWidth 11 gives (64,0,11,23).
+    ''' </summary>
+    Protected Sub CalculateArrowRect()
+        arrowRect = New Rectangle(ClientRectangle.Right - m_ArrowWidth, ClientRectangle.Top, m_ArrowWidth, ClientRectangle.Height)
+    End Sub
+    ''' <summary>
     ''' Vertical and horizontal alignment are mapped separately and then combined.
     ''' TextFormatFlags.Default is zero, meaning top-left, so MiddleRight gives VerticalCenter Or
     ''' Right.

@@ -9,6 +9,14 @@ Partial Class DSPreFields
 
             If t Is Nothing Then Return
 
+            ' The transaction fields first, then the item fields; each starts required and selected.
+            For Each isTxn As Boolean In New Boolean() {True, False}
+                For Each field As ILabeler.Field In t(isTxn)
+                    Dim type As String = field.Type
+                    Dim defaultValue As String = GetDefault(type)
+                    AddFieldsRow(field.Name, Not isTxn, field.Name, field.MaxLen, defaultValue, type, True)
+                Next
+            Next
         End Sub
 
         ''' <summary>

@@ -98,6 +98,7 @@ Public Class ErrorProviderEx
 #Region " Ctor "
 
 	Public Sub New()
+		InitializeComponent()
 	End Sub
 
 	Private Sub InitializeComponent()
