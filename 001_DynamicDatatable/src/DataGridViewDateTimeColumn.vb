@@ -135,8 +135,8 @@ Public Class DataGridViewDateTimeColumn : Inherits DataGridViewColumn
                 Return False
             End If
 
-            Dim editingControl As DataViewDateTimeEditingControl = CType(DataGridView.EditingControl, DataViewDateTimeEditingControl)
-            Return editingControl IsNot Nothing AndAlso editingControl.EditingControlRowIndex <> 0
+            Dim editingControl As DataViewDateTimeEditingControl = TryCast(DataGridView.EditingControl, DataViewDateTimeEditingControl)
+            Return editingControl IsNot Nothing AndAlso editingControl.EditingControlRowIndex = rowIndex
         End Function
 
         Private Sub OnCommonChange()
@@ -476,9 +476,9 @@ Public Class DataGridViewDateTimeColumn : Inherits DataGridViewColumn
 
             Function EditingControlWantsInputKey(ByVal keyData As Keys, _
                 ByVal dataGridViewWantsInputKey As Boolean) As Boolean Implements IDataGridViewEditingControl.EditingControlWantsInputKey
-                ' Keys the grid wants to handle are passed to it. Any other key is left to
-                ' WantsKeys.
-                Return dataGridViewWantsInputKey OrElse WantsKeys(keyData)
+                ' A key that the focused field keeps (WantsKeys) stays with the control; any other
+                ' key goes to the grid when the grid wants it.
+                Return WantsKeys(keyData) OrElse Not dataGridViewWantsInputKey
             End Function
 
             ReadOnly Property EditingPanelCursor() As Cursor Implements IDataGridViewEditingControl.EditingPanelCursor

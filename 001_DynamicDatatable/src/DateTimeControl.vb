@@ -105,11 +105,11 @@ Public Class DateTimeControl
         ElseIf CmbAMPM.ContainsFocus Then
             Select Case keyData
                 Case Keys.Up
-                    ' Up is kept only while PM is not selected, and Down only while AM is not
-                    ' selected.
-                    If CmbAMPM.SelectedIndex <> 1 Then Return True Else Exit Function
-                Case Keys.Down
+                    ' Up moves to the previous item, so it is kept only while AM is not selected,
+                    ' and Down only while PM is not selected.
                     If CmbAMPM.SelectedIndex <> 0 Then Return True Else Exit Function
+                Case Keys.Down
+                    If CmbAMPM.SelectedIndex <> 1 Then Return True Else Exit Function
                 Case Keys.Enter
                     Return True
                 Case Else

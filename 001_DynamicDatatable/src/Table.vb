@@ -20,39 +20,44 @@ Public Class Table
     Public Sub Fill()
 
         'Options here
-        Dim Vals As String() = {Nothing, Nothing, FixDBName(Me.TableName)}
+        ' The schema restriction takes the table's own name; only SQL text needs the brackets.
+        Dim Vals As String() = {Nothing, Nothing, Me.TableName}
         ' Empties the rows first so a reload doesn't add to the old data.
         Clear()
         ' Connection must be set before this call.
         m_con.Open()
-
-        'Get the Schema
-        m_flds.SetFromColumnSchema(m_con.GetSchema("Columns", Vals), m_dtypes)
-        If m_flds.LoadedFromTable Then
-            'Fill if Valid Data
-            m_com.CommandText = "SELECT * FROM " + FixDBName(Me.TableName)
-            m_DA.Fill(Me)
-        End If
-        ' Marks the loaded field definitions as unchanged, so HasSchemaChanged reads False after a
-        ' load.
-        m_flds.AcceptChanges()
-        m_con.Close()
+        Try
+            'Get the Schema
+            m_flds.SetFromColumnSchema(m_con.GetSchema("Columns", Vals), m_dtypes)
+            If m_flds.LoadedFromTable Then
+                'Fill if Valid Data
+                m_com.CommandText = "SELECT * FROM " + FixDBName(Me.TableName)
+                m_DA.Fill(Me)
+            End If
+            ' Marks the loaded field definitions as unchanged, so HasSchemaChanged reads False after
+            ' a load.
+            m_flds.AcceptChanges()
+        Finally
+            m_con.Close()
+        End Try
     End Sub
     Public Sub FillSchema()
-        Dim Vals As String() = {Nothing, Nothing, FixDBName(Me.TableName)}
+        Dim Vals As String() = {Nothing, Nothing, Me.TableName}
         Clear()
         m_con.Open()
-
-        'Get the Schema
-        m_flds.SetFromColumnSchema(m_con.GetSchema("Columns", Vals), m_dtypes)
-        If m_flds.LoadedFromTable Then
-            'Fill if Valid Data
-            m_com.CommandText = "SELECT * FROM " + FixDBName(Me.TableName)
-            ' Loads only the column structure, not the rows.
-            m_DA.FillSchema(Me, SchemaType.Source)
-        End If
-        m_flds.AcceptChanges()
-        m_con.Close()
+        Try
+            'Get the Schema
+            m_flds.SetFromColumnSchema(m_con.GetSchema("Columns", Vals), m_dtypes)
+            If m_flds.LoadedFromTable Then
+                'Fill if Valid Data
+                m_com.CommandText = "SELECT * FROM " + FixDBName(Me.TableName)
+                ' Loads only the column structure, not the rows.
+                m_DA.FillSchema(Me, SchemaType.Source)
+            End If
+            m_flds.AcceptChanges()
+        Finally
+            m_con.Close()
+        End Try
     End Sub
     <Browsable(False)> _
    Public Overridable ReadOnly Property HasSchemaChanged() As Boolean
@@ -141,36 +146,44 @@ Public Class Table
     ''' <remarks></remarks>
     Public Overloads Sub Update()
         ' The database table is rewritten as a whole: every stored row is deleted, then each
-        ' current row is inserted again. Rows deleted locally are simply not reinserted. The
-        ' connection is closed at the end only if it was closed on entry.
+        ' current row is inserted again, in one transaction, so a failing insert leaves the stored
+        ' rows as they were. Rows deleted locally are simply not reinserted. The connection is
+        ' closed at the end only if it was closed on entry.
         Dim restoreClosed As Boolean = False
         m_com.CommandText = "DELETE FROM " + FixDBName(Me.TableName)
         If m_con.State = ConnectionState.Closed Then
             m_con.Open()
             restoreClosed = True
         End If
-
-        'Execute a Delete, followed by adding logic
-        'that insterts every single row in the DB
-        m_com.ExecuteNonQuery()
-
-        'Get the insert Command
-        m_flds.GetInsertCommand(m_com, TableName)
-        Dim r As DataRow
-
-        ' CurrentRows skips rows marked Deleted, so rows removed by ClearAll or Delete never reach
-        ' the insert.
-        For Each r In Me.Select("", "", DataViewRowState.CurrentRows)
-            SetParams(m_com, r)
+        m_com.Transaction = m_con.BeginTransaction()
+        Try
+            'Execute a Delete, followed by adding logic
+            'that insterts every single row in the DB
             m_com.ExecuteNonQuery()
-        Next
-        ' Clears the insert parameters so later commands on the shared m_com don't carry them.
-        m_com.Parameters.Clear()
 
+            'Get the insert Command
+            m_flds.GetInsertCommand(m_com, TableName)
+            Dim r As DataRow
 
-        If restoreClosed Then
-            m_con.Close()
-        End If
+            ' CurrentRows skips rows marked Deleted, so rows removed by ClearAll or Delete never
+            ' reach the insert.
+            For Each r In Me.Select("", "", DataViewRowState.CurrentRows)
+                SetParams(m_com, r)
+                m_com.ExecuteNonQuery()
+            Next
+            m_com.Transaction.Commit()
+        Catch
+            m_com.Transaction.Rollback()
+            Throw
+        Finally
+            ' Clears the insert parameters so later commands on the shared m_com don't carry them.
+            m_com.Parameters.Clear()
+            m_com.Transaction = Nothing
+
+            If restoreClosed Then
+                m_con.Close()
+            End If
+        End Try
         MyBase.AcceptChanges()
     End Sub
 

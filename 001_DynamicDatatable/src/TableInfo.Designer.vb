@@ -669,7 +669,7 @@ Partial Public Class TableInfo
             For x = 0 To fieldRows.Length - 1
                 row = CType(fieldRows(x), FieldsRow)
 
-                fieldList.Append(row.Name)
+                fieldList.Append(Table.FixDBName(row.Name))
                 fieldList.Append(", ")
 
                 params.Append("?, ")
@@ -756,7 +756,7 @@ Partial Public Class TableInfo
 
             For x = 0 To fieldRows.Length - 1
                 row = CType(fieldRows(x), FieldsRow)
-                txt.Append(row.Name)
+                txt.Append(Table.FixDBName(row.Name))
                 txt.Append(" "c)
                 txt.Append(row.DbDataType)
                 txt.Append(", ")
@@ -837,7 +837,7 @@ Partial Public Class TableInfo
 
             Dim row As FieldsRow
 
-            Name = Table.FixDBName(Name)
+            ' Kept as given, as the table's columns are; the SQL brackets a keyword.
 
             row = FindByName(Name)
             If row Is Nothing Then
@@ -860,7 +860,7 @@ Partial Public Class TableInfo
 
             Dim row As FieldsRow
 
-            Name = Table.FixDBName(Name)
+            ' Kept as given, as the table's columns are; the SQL brackets a keyword.
 
             row = FindByName(Name)
             If row Is Nothing Then
@@ -1005,9 +1005,10 @@ Partial Public Class TableInfo
 
             Select Case Type
                 Case "String"
+                    ' A length left unset is 255, as DbDataType writes it.
                     par = com.Parameters.Add("@" + Name, _
                                              OleDb.OleDbType.VarChar, _
-                                             Length)
+                                             If(IsLengthNull(), 255, Length))
                 Case "Int32", "Integer"
                     par = com.Parameters.Add("@" + Name, _
                                              OleDb.OleDbType.Integer)
@@ -1067,7 +1068,7 @@ Partial Public Class TableInfo
             Select Case Type
                 Case "String"
                     c.DataType = GetType(String)
-                    c.MaxLength = Length
+                    c.MaxLength = If(IsLengthNull(), 255, Length)
                 Case "Int32", "Integer"
                     c.DataType = GetType(Integer)
                 Case "Byte"

@@ -27,7 +27,8 @@ Partial Class TableInfo
         ''' </summary>
         ReadOnly Property ColumnNames() As String()
             Get
-                Dim names(Me.Rows.Count - 1) As String
+                ' Sized by the rows Select returns, so deleted field rows leave no empty entries.
+                Dim names(Me.Select("").Length - 1) As String
 
                 Dim x As Object = 0
                 ' Names come in Index order, matching GridColumns and the generated SQL

@@ -39,6 +39,11 @@ Public Class GridTests
             Assert.Equal(New Date(2026, 12, 15, 11, 0, 0), control.Value)
             Assert.Equal({11D, 0D}, {hour.Value, minute.Value})
         End Using
+
+        ' The date cell's editor leaves the grid the keys it wants, such as Tab.
+        Using editor As New DataGridViewDateTimeColumn.DataGridViewDateTimeCell.DataViewDateTimeEditingControl()
+            Assert.False(editor.EditingControlWantsInputKey(Keys.Tab, True))
+        End Using
     End Sub
 
     Private Function BoundTable() As IDTable
@@ -90,6 +95,12 @@ Public Class GridTests
         grid.EditingControl.Text = stamp.ToString()
         Assert.True(grid.EndEdit())
         Assert.Equal(stamp, table(0).Item("Stamp"))
+
+        ' A format set while another column's cell is in edit leaves that editor alone.
+        grid.CurrentCell = grid(0, 0)
+        Assert.True(grid.BeginEdit(True))
+        CType(grid.Columns(5), DataGridViewDateTimeColumn).Format = "d"
+        Assert.Equal("d", CType(grid(5, 0), DataGridViewDateTimeColumn.DataGridViewDateTimeCell).Format)
     End Sub
 
     <Fact>

@@ -23,6 +23,57 @@ Public Class TableTests
         missing.Fill()
         Assert.Equal(0, missing.Count)
         Assert.True(missing.HasSchemaChanged)
+
+        ' Fields left out of a new definition are gone from the names at once.
+        other.BeginUpdateFields()
+        other.UpdateField("Title", CByte(40))
+        other.UpdateField("Qty", "Integer")
+        other.EndUpdateFields()
+        Assert.Equal({"Title", "Qty"}, other.Fields())
+    End Sub
+
+    <Fact>
+    Public Sub KeywordNamesAndATextFieldOfNoLengthRoundTrip()
+        Dim table As IDTable = db.Open("Date")
+        table.BeginUpdateFields()
+        table.UpdateField("When", "DateTime")
+        table.UpdateField("Note", "String")
+        table.EndUpdateFields()
+        table.UpdateSchema()
+        Dim row As IDRow = table.NewIDRow()
+        row.ID = Guid.NewGuid()
+        row.Item("When") = New Date(2026, 12, 15)
+        row.Item("Note") = "kept"
+        table.AddIDRow(row)
+        table.Update()
+
+        Dim other As IDTable = db.Open("Date")
+        other.Fill()
+        Assert.Equal(1, other.Count)
+        Assert.Equal("kept", other(0).Item("Note"))
+        ' The file keeps Note at 255, the length a text field with none is made with.
+        other.BeginUpdateFields()
+        other.UpdateField("When", "DateTime")
+        other.UpdateField("Note", CByte(255))
+        other.EndUpdateFields()
+        Assert.False(other.HasSchemaChanged)
+    End Sub
+
+    <Fact>
+    Public Sub AFailingUpdateKeepsTheStoredRowsAndClosesTheConnection()
+        Dim table As IDTable = db.CreateItems()
+        TestDatabase.AddRow(table, Guid.NewGuid(), "first")
+        TestDatabase.AddRow(table, Guid.NewGuid(), "second")
+        table.Update()
+
+        ' A field defined but not yet created by UpdateSchema fails the insert after the delete.
+        table.UpdateField("Note", CByte(10))
+        Assert.ThrowsAny(Of Exception)(Sub() table.Update())
+        Assert.Equal(ConnectionState.Closed, table.Connection.State)
+
+        Dim other As IDTable = db.Open("Items")
+        other.Fill()
+        Assert.Equal(2, other.Count)
     End Sub
 
     <Fact>

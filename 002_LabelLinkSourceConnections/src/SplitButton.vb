@@ -147,6 +147,10 @@ Public Class SplitButton
         ' The separator runs over the middle two thirds of the arrow area. For height 23 and top 0
         ' it runs from y=4 (Ceiling 3.83) to y=18 (Floor 18.17).
         e.Graphics.DrawLine(separatorPen, arrowRect.Left, arrowRect.Top + CInt(Math.Ceiling(arrowRect.Height / 6)), arrowRect.Left, CInt(Math.Floor(arrowRect.Top + arrowRect.Height * 5 / 6 - 1)))
+        textBrush.Dispose()
+        borderPen.Dispose()
+        ' Pens.SlateGray is a shared system pen; only the disabled one was made here.
+        If Not Me.Enabled Then separatorPen.Dispose()
 
         ' Text is inset 5 px on each side and excludes the arrow width. For width 75 and
         ' ArrowWidth 11 the text box is 54 px wide.
@@ -450,7 +454,7 @@ Public Class SplitButton
                 If m_showMenu Then
                     DropDown.Show(Me, GetDropDownSpawnPoint, DropDownDirection)
                     m_State = ButtonState.MenuUp
-                    If DropDown.ClientRectangle.Contains(PointToScreen(MousePosition)) Then
+                    If DropDown.ClientRectangle.Contains(DropDown.PointToClient(MousePosition)) Then
                         DropDown.Capture = True
                     End If
                 Else

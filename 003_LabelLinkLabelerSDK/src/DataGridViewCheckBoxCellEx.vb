@@ -80,13 +80,14 @@ Public Class DataGridViewCheckBoxCellEx
         If index3 Then
             PaintBorder(graphics, clipBounds, cellBounds, cellStyle, advancedBorderStyle)
         End If
-        ' Move the area inside the left and top borders before centring.
+        ' Move the area inside the borders before centring. BorderWidths gives the left and top
+        ' widths as X and Y, the right and bottom ones as Width and Height.
         Dim rect3 As New Rectangle(cellBounds.Location, cellBounds.Size)
         Dim rectangle4 As Rectangle = BorderWidths(advancedBorderStyle)
         rect3.X += rectangle4.X
         rect3.Y += rectangle4.Y
-        rect3.Height -= rectangle4.Height
-        rect3.Width -= rectangle4.Width
+        rect3.Height -= rectangle4.Y + rectangle4.Height
+        rect3.Width -= rectangle4.X + rectangle4.Width
         Dim point As New Point(rect3.X + (rect3.Width >> 1), rect3.Y + (rect3.Height >> 1))
         Dim checkBoxState As CheckState
         ' CheckState comes from three-state columns and Boolean from two-state ones. Nothing,

@@ -58,8 +58,9 @@ Public Interface ILabeler
         End Sub
 
         Public Sub ExportFile(ByVal path As String)
-            ' The buffer is sized to the whole stream length and filled from the stream's current
-            ' position; the stream is not rewound or closed here.
+            ' The buffer is sized to the whole stream length and filled from the stream's start, so
+            ' each export writes the whole template; the stream is not closed here.
+            m_file.Position = 0
             Dim out(CInt(m_file.Length - 1)) As Byte
             m_file.Read(out, 0, CInt(m_file.Length))
             System.IO.File.WriteAllBytes(path, out)

@@ -48,6 +48,9 @@ Public Class FieldsTests
         Dim path As String = IO.Path.GetTempFileName()
         shipping.ExportFile(path)
         Assert.Equal(New Byte() {1, 2, 3}, IO.File.ReadAllBytes(path))
+        ' A second export writes the whole template again.
+        shipping.ExportFile(path)
+        Assert.Equal(New Byte() {1, 2, 3}, IO.File.ReadAllBytes(path))
         IO.File.Delete(path)
     End Sub
 End Class

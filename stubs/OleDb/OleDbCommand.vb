@@ -9,6 +9,7 @@ Namespace Global.System.Data.OleDb
 
         Public Property CommandText() As String
         Public Property Connection() As OleDbConnection
+        Public Property Transaction() As OleDbTransaction
         Public ReadOnly Property Parameters() As New OleDbParameterCollection()
 
         Public Function ExecuteNonQuery() As Integer
@@ -20,6 +21,7 @@ Namespace Global.System.Data.OleDb
         Friend Function CreateDbCommand() As DbCommand
             Dim com As DbCommand = Connection.Inner.CreateCommand()
             com.CommandText = CommandText
+            If Transaction IsNot Nothing Then com.Transaction = Transaction.Inner
             For Each param As OleDbParameter In Parameters
                 Dim bound As DbParameter = com.CreateParameter()
                 bound.Value = If(param.Value, DBNull.Value)

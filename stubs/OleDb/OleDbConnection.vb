@@ -34,6 +34,10 @@ Namespace Global.System.Data.OleDb
             Inner.Close()
         End Sub
 
+        Public Function BeginTransaction() As OleDbTransaction
+            Return New OleDbTransaction(Inner.BeginTransaction())
+        End Function
+
         ''' <summary>
         ''' Only the Columns collection, restricted to the table named in restrictionValues(2), as an
         ''' OLE DB provider reports it: a table that does not exist gives no rows.
