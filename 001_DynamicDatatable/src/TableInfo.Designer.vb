@@ -846,7 +846,8 @@ Partial Public Class TableInfo
                 If row.Type <> type Then
                     row.Type = type
                 End If
-                If Not row.IsLengthNull Then
+                ' 255, as the file reports a text field made with no length, stands for none.
+                If Not row.IsLengthNull AndAlso row.Length <> 255 Then
                     row.SetLengthNull()
                 End If
                 row.m_updated = True

@@ -51,10 +51,10 @@ Public Class TableTests
         other.Fill()
         Assert.Equal(1, other.Count)
         Assert.Equal("kept", other(0).Item("Note"))
-        ' The file keeps Note at 255, the length a text field with none is made with.
+        ' The same definitions change nothing, so a program's UpdateSchema keeps the rows.
         other.BeginUpdateFields()
         other.UpdateField("When", "DateTime")
-        other.UpdateField("Note", CByte(255))
+        other.UpdateField("Note", "String")
         other.EndUpdateFields()
         Assert.False(other.HasSchemaChanged)
     End Sub
