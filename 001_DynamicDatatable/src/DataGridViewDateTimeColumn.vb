@@ -178,7 +178,7 @@ Public Class DataGridViewDateTimeColumn : Inherits DataGridViewColumn
         End Function
 
         Protected Overrides Function GetErrorIconBounds(ByVal graphics As Graphics, ByVal cellStyle As DataGridViewCellStyle, ByVal rowIndex As Integer) As Rectangle
-            Dim r As Object = MyBase.GetErrorIconBounds(graphics, cellStyle, rowIndex)
+            Dim r As Rectangle = MyBase.GetErrorIconBounds(graphics, cellStyle, rowIndex)
             If Me.DataGridView.RightToLeft = System.Windows.Forms.RightToLeft.Yes Then
                 r.X = r.Left + 16
             Else

@@ -99,9 +99,9 @@ Public Class DateTimeControl
         If DP.ContainsFocus Then
             Return False
         ElseIf NHour.ContainsFocus Then
-            Return NWKeys(NHour, keyData)
+            Return NumericWantsKeys(NHour, keyData)
         ElseIf NMin.ContainsFocus Then
-            Return NWKeys(NMin, keyData)
+            Return NumericWantsKeys(NMin, keyData)
         ElseIf CmbAMPM.ContainsFocus Then
             Select Case keyData
                 Case Keys.Up
@@ -121,7 +121,7 @@ Public Class DateTimeControl
     End Function
 
     
-    Private Shared Function NWKeys(ByVal n As NumericUpDown, ByVal keyData As System.Windows.Forms.Keys)
+    Private Shared Function NumericWantsKeys(ByVal n As NumericUpDown, ByVal keyData As System.Windows.Forms.Keys)
         Dim TB As TextBox = Nothing
         Select Case keyData And Keys.KeyCode
             Case Keys.Right

@@ -1,7 +1,7 @@
 Public Class IDTable
     Inherits Table
 
-    Private m_f As Guid = Guid.Empty
+    Private m_filter As Guid = Guid.Empty
 
     Sub New()
         ' Every IDTable uses "_ID" as its identifier column.
@@ -11,18 +11,18 @@ Public Class IDTable
     <System.ComponentModel.Browsable(False)> _
     Public Property Filter() As Guid
         Get
-            Return m_f
+            Return m_filter
         End Get
         Set(ByVal value As Guid)
-            m_f = value
+            m_filter = value
             ' With no grid bound yet, only the value is stored; the DataGridView setter applies it
             ' after binding.
             If m_bs Is Nothing Then Exit Property
             ' Guid.Empty clears the filter and shows every row.
-            If m_f.Equals(Guid.Empty) Then
+            If m_filter.Equals(Guid.Empty) Then
                 m_bs.Filter = String.Empty
             Else
-                m_bs.Filter = IDColumn & " = '" & m_f.ToString & "'"
+                m_bs.Filter = IDColumn & " = '" & m_filter.ToString & "'"
             End If
         End Set
     End Property
@@ -38,10 +38,10 @@ Public Class IDTable
                 Exit Property
             End If
             MyBase.DataGridView = value
-            If m_f.Equals(Guid.Empty) Then
+            If m_filter.Equals(Guid.Empty) Then
                 m_bs.Filter = String.Empty
             Else
-                m_bs.Filter = IDColumn & " = '" & m_f.ToString & "'"
+                m_bs.Filter = IDColumn & " = '" & m_filter.ToString & "'"
             End If
         End Set
     End Property
@@ -114,21 +114,21 @@ End Class
 Public Class IDRow
     Inherits System.Data.DataRow
 
-    Dim tableID As IDTable
+    Dim idTable As IDTable
 
     Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
         MyBase.New(rb)
-        tableID = CType(Table, IDTable)
+        idTable = CType(Table, IDTable)
     End Sub
 
     Public Property ID() As Guid
         Get
             ' Reading ID on a row with a null ID stores a new Guid, which modifies the row.
-            If IsNull(tableID.IDColumn) Then Me.Item(tableID.IDColumn) = Guid.NewGuid
-            Return CType(Me.Item(tableID.IDColumn), Guid)
+            If IsNull(idTable.IDColumn) Then Me.Item(idTable.IDColumn) = Guid.NewGuid
+            Return CType(Me.Item(idTable.IDColumn), Guid)
         End Get
         Set(ByVal value As Guid)
-            Me.Item(tableID.IDColumn) = value
+            Me.Item(idTable.IDColumn) = value
         End Set
     End Property
 

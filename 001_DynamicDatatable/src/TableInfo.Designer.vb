@@ -1136,8 +1136,8 @@ Partial Public Class TableInfo
                     Case "Int32", "Integer"
                         ret = New DataViewNumericUpDownColumn
                         With CType(ret, DataViewNumericUpDownColumn)
-                            .Maximum = 2147483647
-                            .Minimum = -2147483648
+                            .Maximum = Integer.MaxValue
+                            .Minimum = Integer.MinValue
                             .ThousandsSeparator = True
                             .DecimalPlaces = 0
                             .Increment = 1
@@ -1145,7 +1145,7 @@ Partial Public Class TableInfo
                     Case "Byte"
                         ret = New DataViewNumericUpDownColumn
                         With CType(ret, DataViewNumericUpDownColumn)
-                            .Maximum = 255
+                            .Maximum = Byte.MaxValue
                             .Minimum = 0
                             .ThousandsSeparator = False
                             .DecimalPlaces = 0
@@ -1158,8 +1158,8 @@ Partial Public Class TableInfo
                     Case "Int16", "Short"
                         ret = New DataViewNumericUpDownColumn
                         With CType(ret, DataViewNumericUpDownColumn)
-                            .Maximum = 32767
-                            .Minimum = -32768
+                            .Maximum = Short.MaxValue
+                            .Minimum = Short.MinValue
                             .ThousandsSeparator = True
                             .DecimalPlaces = 0
                             .Increment = 1

@@ -12,7 +12,7 @@ Partial Class TableInfo
                 ' array below is empty, since its upper bound is -1.
                 Dim fieldRows As DataRow() = Me.Select("", "Index")
                 Dim gridCols(fieldRows.Length - 1) As DataGridViewColumn
-                Dim x As Object = 0
+                Dim x As Integer = 0
                 For Each row As FieldsRow In fieldRows
                     gridCols(x) = row.GridColumn
                     x += 1
@@ -30,11 +30,11 @@ Partial Class TableInfo
                 ' Sized by the rows Select returns, so deleted field rows leave no empty entries.
                 Dim names(Me.Select("").Length - 1) As String
 
-                Dim x As Object = 0
+                Dim x As Integer = 0
                 ' Names come in Index order, matching GridColumns and the generated SQL
                 ' statements.
                 For Each row As FieldsRow In Me.Select("", "Index")
-                    names(CInt(x)) = row.Name
+                    names(x) = row.Name
                     x += 1
                 Next
                 Return names
