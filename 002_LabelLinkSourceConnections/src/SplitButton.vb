@@ -119,7 +119,7 @@ Public Class SplitButton
         End If
 
         If Not UseVisualStyleBackColor Then
-            Dim fill As Object = BackColor
+            Dim fill As Color = BackColor
             Dim rect As New Rectangle(ClientRectangle.Location, ClientRectangle.Size)
 
             ' The 4 px inset keeps the themed button border visible around the fill.
@@ -163,7 +163,7 @@ Public Class SplitButton
     Private Shared Function Add(ByVal points() As PointF, ByVal offset As SizeF) As PointF()
         Dim newPoints(points.Length - 1) As PointF
         For i As Integer = 0 To points.Length - 1
-            newPoints(i) = CType(points(i) + offset, PointF)
+            newPoints(i) = points(i) + offset
         Next
         Return newPoints
     End Function
@@ -484,25 +484,18 @@ Public Class SplitButton
         Select Case TextAlign
             Case ContentAlignment.TopLeft, ContentAlignment.TopCenter, ContentAlignment.TopRight
                 flag = TextFormatFlags.Default
-
-                Exit Select
             Case ContentAlignment.BottomLeft, ContentAlignment.BottomCenter, ContentAlignment.BottomRight
                 flag = TextFormatFlags.Bottom
-                Exit Select
             Case Else
                 flag = TextFormatFlags.VerticalCenter
-                Exit Select
         End Select
         Select Case TextAlign
             Case ContentAlignment.TopLeft, ContentAlignment.MiddleLeft, ContentAlignment.BottomLeft
                 flag = flag Or TextFormatFlags.Default
-                Exit Select
             Case ContentAlignment.TopRight, ContentAlignment.MiddleRight, ContentAlignment.BottomRight
                 flag = flag Or TextFormatFlags.Right
-                Exit Select
             Case Else
                 flag = flag Or TextFormatFlags.HorizontalCenter
-                Exit Select
         End Select
         Return flag
     End Function
