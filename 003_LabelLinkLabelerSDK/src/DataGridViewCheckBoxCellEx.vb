@@ -70,25 +70,25 @@ Public Class DataGridViewCheckBoxCellEx
 
         ' The disabled path paints only background, border and glyph. It draws no selection
         ' colour, focus rectangle or error icon.
-        Dim index3 As Boolean = ((paintParts And DataGridViewPaintParts.Background) <> DataGridViewPaintParts.None)
-        If index3 Then
+        Dim partPainted As Boolean = ((paintParts And DataGridViewPaintParts.Background) <> DataGridViewPaintParts.None)
+        If partPainted Then
             Dim brush As New SolidBrush(cellStyle.BackColor)
             graphics.FillRectangle(brush, cellBounds)
             brush.Dispose()
         End If
-        index3 = ((paintParts And DataGridViewPaintParts.Border) = DataGridViewPaintParts.Border)
-        If index3 Then
+        partPainted = ((paintParts And DataGridViewPaintParts.Border) = DataGridViewPaintParts.Border)
+        If partPainted Then
             PaintBorder(graphics, clipBounds, cellBounds, cellStyle, advancedBorderStyle)
         End If
         ' Move the area inside the borders before centring. BorderWidths gives the left and top
         ' widths as X and Y, the right and bottom ones as Width and Height.
-        Dim rect3 As New Rectangle(cellBounds.Location, cellBounds.Size)
-        Dim rectangle4 As Rectangle = BorderWidths(advancedBorderStyle)
-        rect3.X += rectangle4.X
-        rect3.Y += rectangle4.Y
-        rect3.Height -= rectangle4.Y + rectangle4.Height
-        rect3.Width -= rectangle4.X + rectangle4.Width
-        Dim point As New Point(rect3.X + (rect3.Width >> 1), rect3.Y + (rect3.Height >> 1))
+        Dim contentBounds As New Rectangle(cellBounds.Location, cellBounds.Size)
+        Dim borderWidths As Rectangle = Me.BorderWidths(advancedBorderStyle)
+        contentBounds.X += borderWidths.X
+        contentBounds.Y += borderWidths.Y
+        contentBounds.Height -= borderWidths.Y + borderWidths.Height
+        contentBounds.Width -= borderWidths.X + borderWidths.Width
+        Dim point As New Point(contentBounds.X + (contentBounds.Width >> 1), contentBounds.Y + (contentBounds.Height >> 1))
         Dim checkBoxState As CheckState
         ' CheckState comes from three-state columns and Boolean from two-state ones. Nothing,
         ' DBNull or any other type draws unchecked.
@@ -114,14 +114,14 @@ Public Class DataGridViewCheckBoxCellEx
                 point.Y -= (glyphSize.Height >> 1) + (glyphSize.Height And 1)
                 CheckBoxRenderer.DrawCheckBox(graphics, point, CheckedDisabled)
             Case CheckState.Indeterminate
-                Dim size2 As Size = CheckBoxRenderer.GetGlyphSize(graphics, MixedDisabled)
-                point.X -= (size2.Width >> 1) + (size2.Width And 1)
-                point.Y -= (size2.Height >> 1) + (size2.Height And 1)
+                Dim glyphSize As Size = CheckBoxRenderer.GetGlyphSize(graphics, MixedDisabled)
+                point.X -= (glyphSize.Width >> 1) + (glyphSize.Width And 1)
+                point.Y -= (glyphSize.Height >> 1) + (glyphSize.Height And 1)
                 CheckBoxRenderer.DrawCheckBox(graphics, point, MixedDisabled)
             Case Else
-                Dim size1 As Size = CheckBoxRenderer.GetGlyphSize(graphics, UncheckedDisabled)
-                point.X -= (size1.Width >> 1) + (size1.Width And 1)
-                point.Y -= (size1.Height >> 1) + (size1.Height And 1)
+                Dim glyphSize As Size = CheckBoxRenderer.GetGlyphSize(graphics, UncheckedDisabled)
+                point.X -= (glyphSize.Width >> 1) + (glyphSize.Width And 1)
+                point.Y -= (glyphSize.Height >> 1) + (glyphSize.Height And 1)
                 CheckBoxRenderer.DrawCheckBox(graphics, point, UncheckedDisabled)
         End Select
 

@@ -10,7 +10,7 @@ Public Class ErrorProviderEx
 
 #Region " Private Vars "
 
-	Private m_off As Integer
+	Private m_offset As Integer
 	Private m_count As Integer = 0
 
 #End Region
@@ -51,9 +51,9 @@ Public Class ErrorProviderEx
 				' A numeric Tag marks a control that is already shrunk, so it is not cut twice.
 				If resize AndAlso Not (Not Control.Tag Is Nothing AndAlso IsNumeric(Control.Tag)) Then
 					With Control
-						.Width -= Me.m_off
+						.Width -= Me.m_offset
 					End With
-					Control.Tag = Me.m_off
+					Control.Tag = Me.m_offset
 				End If
 				Me.Count += 1
 			Else
@@ -64,10 +64,10 @@ Public Class ErrorProviderEx
 
 	Public Property Offset() As Integer
 		Get
-			Return Me.m_off
+			Return Me.m_offset
 		End Get
 		Set(ByVal value As Integer)
-			Me.m_off = value
+			Me.m_offset = value
 		End Set
 	End Property
 	Private Property Count() As Integer
@@ -75,10 +75,10 @@ Public Class ErrorProviderEx
 			Return Me.m_count
 		End Get
 		Set(ByVal value As Integer)
-			Dim errwas As Boolean = Me.HasErrors
+			Dim hadErrors As Boolean = Me.HasErrors
 			Me.m_count = value
 			RaiseEvent ErrorCountChanged(Me, EventArgs.Empty)
-			If Me.HasErrors <> errwas Then
+			If Me.HasErrors <> hadErrors Then
 				RaiseEvent HasErrorChanged(Me, EventArgs.Empty)
 			End If
 		End Set

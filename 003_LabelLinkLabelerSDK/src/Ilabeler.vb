@@ -26,9 +26,9 @@ Public Interface ILabeler
 
     Class LabelTemplateFile : Inherits ListViewItem
         Private m_file As IO.Stream
-        Private m_if As Field()
-        Private m_tf As Field()
-        Private m_Items As Integer
+        Private m_itemFields As Field()
+        Private m_txnFields As Field()
+        Private m_itemsPerLabel As Integer
         Private m_qty As Boolean
         Private m_ext As String
 
@@ -38,20 +38,20 @@ Public Interface ILabeler
             MyBase.New(Name, Image.ToString())
 
             m_ext = FileExt
-            m_Items = itemsperlab
+            m_itemsPerLabel = itemsperlab
             m_file = FileStream
             m_qty = isqty
             ' Nothing for either field list is stored as an empty array, so GetFields never
             ' returns Nothing.
             If ItemFields Is Nothing Then
-                m_if = New Field() {}
+                m_itemFields = New Field() {}
             Else
-                m_if = ItemFields
+                m_itemFields = ItemFields
             End If
             If TxnFields Is Nothing Then
-                m_tf = New Field() {}
+                m_txnFields = New Field() {}
             Else
-                m_tf = TxnFields
+                m_txnFields = TxnFields
             End If
 
             Me.ToolTipText = desc
@@ -72,16 +72,16 @@ Public Interface ILabeler
         Default ReadOnly Property GetFields(ByVal isTxn As Boolean) As Field()
             Get
                 If isTxn Then
-                    Return m_tf
+                    Return m_txnFields
                 Else
-                    Return m_if
+                    Return m_itemFields
                 End If
             End Get
         End Property
 
         ReadOnly Property ItemsPerLabel() As Integer
             Get
-                Return m_Items
+                Return m_itemsPerLabel
             End Get
         End Property
 
